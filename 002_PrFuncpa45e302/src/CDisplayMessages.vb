@@ -1,6 +1,6 @@
 #Region "MIDETRA Import"
 
-Imports MIDETRA.DTM.PrivateFunctions
+Imports IKS.DTM.PrivateFunctions
 Imports MIDETRA.GeneralUse
 Imports PrFunc_pa45e302.GeneralUse
 
@@ -278,7 +278,7 @@ Public Class CDisplayMessages
     ''' <remarks></remarks>
     ''' <creation date="01.05.2006" author=""></creation>
     ''' <history></history>
-    Private Function OpenConnection(ByVal a_type As MIDETRA.DTM.PrivateFunctions.TValidateType) As Boolean
+    Private Function OpenConnection(ByVal a_type As IKS.DTM.PrivateFunctions.TValidateType) As Boolean
         ' Returns False when a connection is already open, so True means it was opened by this
         ' call.
         If m_IsConnectionOpened Then
@@ -344,7 +344,7 @@ Public Class CDisplayMessages
     ''' <history></history>
     Private Sub cbxCyclicUpdate_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbxCyclicUpdate.CheckedChanged
         If cbxCyclicUpdate.Checked Then
-            OpenConnection(MIDETRA.DTM.PrivateFunctions.TValidateType.Write)
+            OpenConnection(IKS.DTM.PrivateFunctions.TValidateType.Write)
             ReadVersion()
         End If
         UpdateGUI()

@@ -2,7 +2,7 @@ Imports JALDETO.GUI.Controls
 Imports JALDETO.GUI
 Imports JALDETO.GUI.GeneralUse
 Imports JALDETO.GUI.BusinessObjects
-Imports MIDETRA.DTM.PrivateFunctions
+Imports IKS.DTM.PrivateFunctions
 
 ''' <summary>
 ''' Read-only panel for a transmitter's value, quality, limit status and unit, with range rows and a
@@ -43,7 +43,7 @@ Public Class CProfibusMeasurement
     ''' <summary>
     ''' PrivateInit binds controls, so it must run after InitializeComponent has created them.
     ''' </summary>
-    Public Sub New(ByVal a_args() As MIDETRA.DTM.PrivateFunctions.IFunctionArgument, ByVal a_env As MIDETRA.DTM.PrivateFunctions.IAppEnvironment)
+    Public Sub New(ByVal a_args() As IKS.DTM.PrivateFunctions.IFunctionArgument, ByVal a_env As IKS.DTM.PrivateFunctions.IAppEnvironment)
         MyBase.New(a_args, a_env)
 
         InitializeComponent()
@@ -103,7 +103,7 @@ Public Class CProfibusMeasurement
 #End Region
 
 #Region "Private Methods"
-    Private Sub PrivateInit(ByVal a_args() As MIDETRA.DTM.PrivateFunctions.IFunctionArgument, ByVal a_env As MIDETRA.DTM.PrivateFunctions.IAppEnvironment)
+    Private Sub PrivateInit(ByVal a_args() As IKS.DTM.PrivateFunctions.IFunctionArgument, ByVal a_env As IKS.DTM.PrivateFunctions.IAppEnvironment)
         ' Cyclic reading is offered only when the value argument has a communication item.
         cbxCyclicUpdate.Enabled = (FunctionArguments(C_OutValue).CommunicationItem <> "")
 
@@ -226,7 +226,7 @@ Public Class CProfibusMeasurement
     End Sub
 
     Private Sub ReadMeasurement()
-        Dim lCommunicationArgs(3) As MIDETRA.DTM.PrivateFunctions.IFunctionArgument
+        Dim lCommunicationArgs(3) As IKS.DTM.PrivateFunctions.IFunctionArgument
 
         ' Subtracting C_OutValue packs the values from slot 0: value 0, quality 1, limit 2, unit
         ' 3.
@@ -284,7 +284,7 @@ Public Class CProfibusMeasurement
     ''' <summary>
     ''' An error ends cyclic reading. Unchecking the box here starts no new read.
     ''' </summary>
-    Private Sub OperationWithDevice_Error(ByVal a_args As MIDETRA.DTM.PrivateFunctions.ICommunicationItemEventArgs) Handles MyBase.CommTransactionsFinishedWithError
+    Private Sub OperationWithDevice_Error(ByVal a_args As IKS.DTM.PrivateFunctions.ICommunicationItemEventArgs) Handles MyBase.CommTransactionsFinishedWithError
         If m_State = eStates.NoAction Then
             Exit Sub
         End If
