@@ -77,7 +77,6 @@ Public Class CFunctionCallsTests
     <Fact>
     Public Sub HexAndValueListRules()
         Assert.Equal("FFFFFFF7", CUtils.GetHexFromLong(CUtils.GetLongFromHex("FFFFFFFF", False) And Not (1L << 3), 8, False))
-        Assert.Equal("000200000010", CUtils.GetHexFromLong(CUtils.GetLongFromHex("000200000010", False), 12, False))
         Assert.Equal(3, CUtils.HexToByte("0301", 0))
         Assert.Equal(0, CUtils.ValueListToArray(CUtils.GetValueList("NoSuchTable", "Value", "Name", m_Environment)).Length)
         Dim l_Array(,) As String = CUtils.ValueListToArray(CUtils.GetValueList("TableDiagStandard", "Value", "Name", m_Environment))

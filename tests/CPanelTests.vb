@@ -30,7 +30,7 @@ Public Class CPanelTests
         Assert.Equal(New Object() {"Memory error", "Cold start", "Hardware failure", "Maintenance required"}, Column(l_Std, 0))
         Assert.Equal(New Object() {True, True, False, False}, Column(l_Std, 1))
         FindControl(Of CJaldetoButton)(l_Panel, "btnResetAllFlags").PerformClick()
-        Assert.True(PumpUntil(Function() Not CBool(l_Std(1, 1))))
+        Assert.True(PumpUntil(Function() Not Column(l_Std, 1).Contains(True)))
         Assert.Equal({"00000000", "000000000000"}, {DeviceValue("DiagStdHistory"), DeviceValue("DiagExtHistory")})
         Assert.DoesNotContain(True, Column(FindControl(Of C1FlexGrid)(l_Panel, "FG_Ext"), 1))
         l_Panel.Close()
