@@ -287,7 +287,8 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>
-        ''' An edit being committed raises ValidateEdit; Cancel ends the edit with the old value.
+        ''' An edit being committed raises ValidateEdit; Cancel ends the edit with the old value, and a
+        ''' check box, drawn from its editing value while that is marked changed, shows the old value again.
         ''' </summary>
         Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
             MyBase.OnCellValidating(e)
@@ -296,6 +297,7 @@ Namespace C1.Win.C1FlexGrid
             RaiseEvent ValidateEdit(Me, l_Args)
             If l_Args.Cancel Then
                 e.Cancel = True
+                If TypeOf Me.CurrentCell Is IDataGridViewEditingCell Then DirectCast(Me.CurrentCell, IDataGridViewEditingCell).EditingCellValueChanged = False
                 Me.CancelEdit()
             End If
         End Sub

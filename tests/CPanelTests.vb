@@ -75,15 +75,19 @@ Public Class CPanelTests
         Dim l_Panel As CJaldetoAuxPrivateGUIComm = CFrameWindow.CreatePanel("COriginalDiagnosis", m_Environment, 0)
         Dim l_Std As C1FlexGrid = FindControl(Of C1FlexGrid)(l_Panel, "FG_Std")
         Assert.True(PumpUntil(Function() CBool(l_Std(1, 2))))
+        Dim l_Cell As DataGridViewCheckBoxCell = DirectCast(DirectCast(l_Std, DataGridView).Item(2, 0), DataGridViewCheckBoxCell)
         Dim l_Box As String = CatchMessageBox(
             Sub()
-                l_Std.CurrentCell = DirectCast(l_Std, DataGridView).Item(2, 0)
+                l_Std.CurrentCell = l_Cell
                 l_Std.BeginEdit(False)
-                DirectCast(l_Std.CurrentCell, DataGridViewCheckBoxCell).EditingCellFormattedValue = False
+                l_Cell.EditingCellFormattedValue = False
+                l_Cell.EditingCellValueChanged = True
                 l_Std.EndEdit()
             End Sub)
         Assert.Contains("Enter the service password to change the filter.", l_Box)
         Assert.True(CBool(l_Std(1, 2)))
+        ' The box is drawn from its editing value while that is marked changed, else from its value.
+        Assert.True(CBool(If(l_Cell.EditingCellValueChanged, l_Cell.EditingCellFormattedValue, l_Cell.Value)))
         l_Panel.Close()
     End Sub
 
