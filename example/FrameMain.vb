@@ -12,9 +12,13 @@ Imports JALDETO.GUI
 Public Module MFrameMain
 
     ''' <summary>
-    ''' "/register", "/unregister", or "/accesslevel=N" (1 unless given) for the window.
+    ''' "/register", "/unregister", "/call NAME VALUE...", or "/accesslevel=N" (1 unless given) for the window.
     ''' </summary>
     Public Sub Main(ByVal a_args() As String)
+        If a_args.Length > 1 AndAlso a_args(0) = "/call" Then
+            CallFunction(a_args(1), a_args.Skip(2).ToArray())
+            Return
+        End If
         If a_args.Contains("/register") OrElse a_args.Contains("/unregister") Then
             RunRegistration(a_args.Contains("/register"))
             Console.WriteLine("FDT catalog " & CRTRegisterServices.CatalogPath & ":")
@@ -24,6 +28,20 @@ Public Module MFrameMain
         Dim l_AccessLevel As Integer = a_args.Where(Function(a_Arg) a_Arg.StartsWith("/accesslevel=")) _
                                              .Select(Function(a_Arg) CInt(a_Arg.Substring(13))).DefaultIfEmpty(1).First()
         Application.Run(New CFrameWindow(New CAppEnvironment("en", New CSimulatedDevice()), l_AccessLevel))
+    End Sub
+
+    ''' <summary>
+    ''' Calls the shared function a_Name of CFunctionCalls by its name, as the framework does while a user
+    ''' edits parameters: a function argument of each value, which is also its default value, and an
+    ''' environment like the window's. Prints what it returns, then each argument after the call.
+    ''' </summary>
+    Public Sub CallFunction(ByVal a_Name As String, ByVal a_Values() As String)
+        Dim l_Args() As IFunctionArgument = a_Values.Select(Function(a_Value) New CFunctionArgument(a_Value, "", a_Value)).ToArray()
+        Dim l_Environment As New CAppEnvironment("en", New CSimulatedDevice())
+        Console.WriteLine("Returns: " & CStr(CallByName(New PrFunc_pa45e302.IFC300.CFunctionCalls(), a_Name, CallType.Method, l_Args, l_Environment)))
+        For l_Index As Integer = 0 To l_Args.Length - 1
+            Console.WriteLine("Argument " & l_Index & ": " & l_Args(l_Index).Value)
+        Next
     End Sub
 
     ''' <summary>
