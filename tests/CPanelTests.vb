@@ -27,12 +27,23 @@ Public Class CPanelTests
         Dim l_Panel As CJaldetoAuxPrivateGUIComm = CFrameWindow.CreatePanel("CDiagnosisHistory", m_Environment, 1)
         Dim l_Std As C1FlexGrid = FindControl(Of C1FlexGrid)(l_Panel, "FG_Std")
         Assert.True(PumpUntil(Function() CBool(l_Std(1, 1))))
+        l_Panel.SetLanguage("en")
         Assert.Equal(New Object() {"Memory error", "Cold start", "Hardware failure", "Maintenance required"}, Column(l_Std, 0))
         Assert.Equal(New Object() {True, True, False, False}, Column(l_Std, 1))
+        m_Device.WriteItem("ServicePassword", "1234")
         FindControl(Of CJaldetoButton)(l_Panel, "btnResetAllFlags").PerformClick()
         Assert.True(PumpUntil(Function() Not Column(l_Std, 1).Contains(True)))
-        Assert.Equal({"00000000", "000000000000"}, {DeviceValue("DiagStdHistory"), DeviceValue("DiagExtHistory")})
+        Assert.Equal({"0000", "00000000", "000000000000"}, {DeviceValue("ServicePassword"), DeviceValue("DiagStdHistory"), DeviceValue("DiagExtHistory")})
         Assert.DoesNotContain(True, Column(FindControl(Of C1FlexGrid)(l_Panel, "FG_Ext"), 1))
+        l_Panel.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DiagnosisHistoryOffersResetAllFromAccessLevel1()
+        Dim l_Panel As CJaldetoAuxPrivateGUIComm = CFrameWindow.CreatePanel("CDiagnosisHistory", m_Environment, 0)
+        Dim l_Update As CJaldetoButton = FindControl(Of CJaldetoButton)(l_Panel, "btnUpdate")
+        Assert.True(PumpUntil(Function() l_Update.Enabled))
+        Assert.False(FindControl(Of CJaldetoButton)(l_Panel, "btnResetAllFlags").Enabled)
         l_Panel.Close()
     End Sub
 
@@ -50,6 +61,7 @@ Public Class CPanelTests
         Dim l_Table As C1FlexGrid = FindControl(Of C1FlexGrid)(l_Panel, "FG_Table")
         Dim l_Messages As Func(Of Object()) = Function() Column(l_Table, 0).Where(Function(a_Text) a_Text IsNot Nothing).ToArray()
         Assert.True(PumpUntil(Function() l_Messages().Length > 0))
+        l_Panel.SetLanguage("en")
         Assert.Equal(New Object() {"Sensor error", "Flow over range", "Simulation active"}, l_Messages())
         FindControl(Of CheckBox)(l_Panel, "cbxCyclicUpdate").Checked = True
         m_Device.WriteItem("PrmDispInfo", "2")
@@ -62,6 +74,7 @@ Public Class CPanelTests
         Dim l_Panel As CJaldetoAuxPrivateGUIComm = CFrameWindow.CreatePanel("COriginalDiagnosis", m_Environment, 1)
         Dim l_Std As C1FlexGrid = FindControl(Of C1FlexGrid)(l_Panel, "FG_Std")
         Assert.True(PumpUntil(Function() CBool(l_Std(1, 2))))
+        l_Panel.SetLanguage("en")
         Assert.Equal({"Memory error", True}, {l_Std(1, 0), l_Std(1, 1)})
         l_Std(1, 2) = False
         FindControl(Of CJaldetoButton)(l_Panel, "btnWriteMasks").PerformClick()
@@ -93,12 +106,14 @@ Public Class CPanelTests
 
     <Fact>
     Public Sub MeasurementShowsValueUnitQualityAndLimitTexts()
+        m_Device.WriteItem("HighRange", "40.5")
         Dim l_Panel As CJaldetoAuxPrivateGUIComm = CFrameWindow.CreatePanel("CProfibusMeasurement", m_Environment, 1)
         Dim l_Value As CParameterControl = FindControl(Of CParameterControl)(l_Panel, "pcOutVal")
         Assert.True(PumpUntil(Function() l_Value.Proc = "12.5"))
         Assert.Equal("m3/h", l_Value.Unit)
         Assert.Equal("Good", FindControl(Of CParameterControl)(l_Panel, "cpOutQuality").Proc)
         Assert.Equal("Not limited", FindControl(Of CParameterControl)(l_Panel, "cpOutLimit").Proc)
+        Assert.Equal("40.5", FindControl(Of CParameterControl)(l_Panel, "cpHighRange").Proc)
         Assert.Equal(12.5, FindControl(Of CJaldetoValueBar)(l_Panel, "ValueBar").Value)
         l_Panel.Close()
     End Sub

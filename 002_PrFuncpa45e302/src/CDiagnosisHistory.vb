@@ -105,9 +105,9 @@ Public Class CDiagnosisHistory
                 Dim l_Diag As Integer
                 For l_Diag = 0 To CInt(Me.m_Diag.Length - 1)
                     ' BitName is stored because UpdateFlextGrid_1 rewrites the row names from it
-                    ' when it reorders the rows.
+                    ' when it reorders the rows. TableRow is the row the bit was last drawn in.
                     Me.m_Diag(l_Diag).BitName = .GetEntry(Me.m_Diag(l_Diag).DictionaryID)
-                    Me.FG_Std.Item(l_Diag + 1, 0) = Me.m_Diag(l_Diag).BitName
+                    Me.FG_Std.Item(Me.m_Diag(l_Diag).TableRow, 0) = Me.m_Diag(l_Diag).BitName
                 Next
 
                 Me.lblDiagExt.Text = .GetEntry("Diag_Extension")
@@ -115,7 +115,7 @@ Public Class CDiagnosisHistory
                 Me.FG_Ext.Item(0, 1) = .GetEntry("Diag_colValue")
                 For l_Diag = 0 To CInt(Me.m_DiagExt.Length - 1)
                     Me.m_DiagExt(l_Diag).BitName = .GetEntry(Me.m_DiagExt(l_Diag).DictionaryID)
-                    Me.FG_Ext.Item(l_Diag + 1, 0) = Me.m_DiagExt(l_Diag).BitName
+                    Me.FG_Ext.Item(Me.m_DiagExt(l_Diag).TableRow, 0) = Me.m_DiagExt(l_Diag).BitName
                 Next
 
             End With
@@ -210,6 +210,7 @@ Public Class CDiagnosisHistory
             ' the reset masks to reach a bit, standard indices must stay below 32 and extended
             ' indices below 48.
             a_Diag(l_Diag).BitStringPos = 1L << CInt(l_ValueArr(l_Diag, 0))
+            a_Diag(l_Diag).TableRow = l_Diag + 1
         Next
 
     End Sub
@@ -310,9 +311,9 @@ Public Class CDiagnosisHistory
         Dim l_updateEnabled As Boolean = False
         Dim v_resetEnabled As Boolean = False
 
-        ' When a_ena is False, every button is disabled. Only Reset Marked depends on the access
-        ' level and on a marked row. Update and Reset All need only a communication item and an
-        ' idle state.
+        ' When a_ena is False, every button is disabled. Reset All and Reset Marked need an access
+        ' level of at least 1, Reset Marked also a marked row. Update needs only a communication
+        ' item and an idle state.
         If a_ena = True Then
             v_isOnline = (Me.FunctionArguments(C_VersionPrm).CommunicationItem <> "")
 
@@ -324,7 +325,7 @@ Public Class CDiagnosisHistory
 
         Me.btnUpdate.Enabled = (v_isOnline And (Me.m_State = eStates.NoAction))
         Me.btnResetMarkedFlags.Enabled = (v_resetEnabled And (Me.m_State = eStates.NoAction))
-        Me.btnResetAllFlags.Enabled = (v_isOnline And (Me.m_State = eStates.NoAction))
+        Me.btnResetAllFlags.Enabled = (l_updateEnabled And (Me.m_State = eStates.NoAction))
 
     End Sub
 
@@ -533,7 +534,7 @@ Public Class CDiagnosisHistory
                             Me.ReadDiagnosisHistory()
 
                         Case eStates.WriteData_InProgress
-                            Me.ResetDiagnosisHistory()
+                            Me.WritePassword()
                     End Select
                 End If
 

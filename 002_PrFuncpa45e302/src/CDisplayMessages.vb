@@ -128,10 +128,9 @@ Public Class CDisplayMessages
 
                 FG_Table.Item(0, 0) = .GetEntry("Diag_colName")
 
-                Dim index As Integer
-                For index = 0 To m_DisErrors.Length - 1
-                    FG_Table.Item(index + 1, 0) = .GetEntry(m_DisErrors(index).Name)
-                Next
+                ' The rows hold only the active messages of all five tables, so they are listed
+                ' again in the new language.
+                UpdateGUI()
             End With
         Catch ex As Exception
             Call CUtils.ShowException(System.Reflection.MethodBase.GetCurrentMethod, ex, AppEnvironment)
@@ -354,9 +353,12 @@ Public Class CDisplayMessages
         Select Case m_State
             Case eStates.ReadVersion
                 Dim firmwareVersion As Byte = CUtils.HexToByte(Me.FunctionArguments(C_VersionPrm).Value, 0)
-                ' A version below C_StartVersionNum (3), e.g. 2, only shows the message, and no
-                ' message parameters are read.
+                ' A version below C_StartVersionNum (3), e.g. 2, ends the reading with the message,
+                ' and no message parameters are read.
                 If firmwareVersion < C_StartVersionNum Then
+                    CloseConnection()
+                    m_State = eStates.NoAction
+                    cbxCyclicUpdate.Checked = False
                     CUtils.FrameMessage( _
                         Me.AppEnvironment, _
                         "$msg_TooOldVersion", _

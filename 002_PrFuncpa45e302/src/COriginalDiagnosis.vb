@@ -84,7 +84,9 @@ Inherits CJaldetoAuxPrivateGUIComm
                 Me.FG_Std(0, 2) = .GetEntry("Diag_colFilter")
                 For i As Integer = 0 To Me.m_Diag.Length - 1
                     Me.m_Diag(i).BitName = .GetEntry(Me.m_Diag(i).DictionaryID)
-                    Me.FG_Std(i + 1, 0) = m_Diag(i).BitName
+                    ' TableRow is the row the bit was last drawn in, as UpdateFlextGrid_1
+                    ' reorders the rows.
+                    Me.FG_Std(m_Diag(i).TableRow, 0) = m_Diag(i).BitName
                 Next
 
                 Me.lblDiagExt.Text = .GetEntry("Diag_Extension")
@@ -93,7 +95,7 @@ Inherits CJaldetoAuxPrivateGUIComm
                 Me.FG_Ext(0, 2) = .GetEntry("Diag_colFilter")
                 For i As Integer = 0 To Me.m_DiagExt.Length - 1
                     Me.m_DiagExt(i).BitName = .GetEntry(Me.m_DiagExt(i).DictionaryID)
-                    Me.FG_Ext(i + 1, 0) = m_DiagExt(i).BitName
+                    Me.FG_Ext(m_DiagExt(i).TableRow, 0) = m_DiagExt(i).BitName
                 Next
             End With
         Catch ex As Exception
@@ -175,6 +177,7 @@ Inherits CJaldetoAuxPrivateGUIComm
             ' Name holds a bit position, turned into a single-bit mask. Example: "5" gives 32
             ' (0x20). The Long shift count is masked to 0..63.
             a_Diag(i).BitStringPos = 1L << CInt(valArray(i, 0)) 'Name=BitPosition im Grid.
+            a_Diag(i).TableRow = i + 1
         Next
     End Sub
 

@@ -140,7 +140,7 @@ Partial Class CProfibusMeasurement
         'cpHighRange
         '
         Me.cpHighRange.Caption = "Upper Range"
-        Me.cpHighRange.ControlType = JALDETO.GUI.Controls.CParameterControl.e_ParamType.PT_Integer
+        Me.cpHighRange.ControlType = JALDETO.GUI.Controls.CParameterControl.e_ParamType.PT_Real
         Me.cpHighRange.Conversion = 1.0R
         Me.cpHighRange.Edit = ""
         Me.cpHighRange.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))

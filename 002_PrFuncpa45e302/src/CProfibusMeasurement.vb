@@ -156,7 +156,7 @@ Public Class CProfibusMeasurement
         UpdateGUI()
 
         ' Clears the units set by the first UpdateGUI. The next UpdateGUI, after a read or a
-        ' checkbox change, sets them again.
+        ' checkbox change, sets them again; without a read it runs at once.
         pcOutVal.Unit = ""
         cpHighRange.Unit = ""
         cpLowRange.Unit = ""
@@ -167,6 +167,7 @@ Public Class CProfibusMeasurement
             ReadMeasurement()
         Else
             m_State = eStates.NoAction
+            UpdateGUI()
         End If
     End Sub
 
