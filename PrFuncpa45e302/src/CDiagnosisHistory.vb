@@ -104,8 +104,8 @@ Public Class CDiagnosisHistory
                 Me.FG_Std.Item(0, 1) = .GetEntry("Diag_colValue")
                 Dim l_Diag As Integer
                 For l_Diag = 0 To CInt(Me.m_Diag.Length - 1)
-                    ' BitName is stored because UpdateFlextGrid_1 rewrites the row names from it
-                    ' when it reorders the rows. TableRow is the row the bit was last drawn in.
+                    ' BitName is stored because UpdateFlexGridSetBitsFirst rewrites the row names from
+                    ' it when it reorders the rows. TableRow is the row the bit was last drawn in.
                     Me.m_Diag(l_Diag).BitName = .GetEntry(Me.m_Diag(l_Diag).DictionaryID)
                     Me.FG_Std.Item(Me.m_Diag(l_Diag).TableRow, 0) = Me.m_Diag(l_Diag).BitName
                 Next
@@ -215,7 +215,7 @@ Public Class CDiagnosisHistory
 
     End Sub
 
-    Private Sub UpdateFlextGrid_1(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, _
+    Private Sub UpdateFlexGridSetBitsFirst(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, _
                                   ByVal a_DiagInfo() As T_BitInfo, ByVal a_DiagValue As String)
 
         Dim l_Diag As Integer
@@ -263,7 +263,7 @@ Public Class CDiagnosisHistory
         Next
     End Sub
 
-    Private Sub UpdateFlextGrid_2(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, _
+    Private Sub UpdateFlexGridInTableOrder(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, _
                                   ByVal a_DiagInfo() As T_BitInfo, ByVal a_DiagValue As String)
 
         Dim l_DiagValue As Int64
@@ -282,8 +282,8 @@ Public Class CDiagnosisHistory
 
     Private Sub UpdateGUI()
 
-        Me.UpdateFlextGrid_1(Me.FG_Std, Me.m_Diag, Me.FunctionArguments(C_DiagStdHistory).Value)
-        Me.UpdateFlextGrid_1(Me.FG_Ext, Me.m_DiagExt, Me.FunctionArguments(C_DiagExtHistory).Value)
+        Me.UpdateFlexGridSetBitsFirst(Me.FG_Std, Me.m_Diag, Me.FunctionArguments(C_DiagStdHistory).Value)
+        Me.UpdateFlexGridSetBitsFirst(Me.FG_Ext, Me.m_DiagExt, Me.FunctionArguments(C_DiagExtHistory).Value)
     End Sub
 
     Private Function ExtractMaskFromFlexGrid(ByVal a_fg As C1FlexGrid, ByVal a_Diag() As T_BitInfo, _
@@ -292,40 +292,40 @@ Public Class CDiagnosisHistory
         ' The mask starts as all ones over a_Len hex digits, so a 1 keeps a flag and a 0 resets
         ' it. For example, with a_Len 8 and a marked bit whose BitStringPos is 8, the result is
         ' "FFFFFFF7". a_Len can be at most 12.
-        Dim l_Temp As Int64 = GeneralUse.CUtils.GetLongFromHex("FFFFFFFFFFFF".Substring(0, a_Len), False)
+        Dim l_Mask As Int64 = GeneralUse.CUtils.GetLongFromHex("FFFFFFFFFFFF".Substring(0, a_Len), False)
 
         For l_Diag = 0 To a_Diag.Length - 1
             ' A bit is cleared from the mask only when it is currently set (column 1) and marked
             ' for reset (column 2). TableRow locates the row because the grid order differs from
             ' the array order.
             If CBool(a_fg(a_Diag(l_Diag).TableRow, 1)) AndAlso CBool(a_fg(a_Diag(l_Diag).TableRow, 2)) Then
-                l_Temp = l_Temp And Not a_Diag(l_Diag).BitStringPos
+                l_Mask = l_Mask And Not a_Diag(l_Diag).BitStringPos
             End If
         Next
-        Return GeneralUse.CUtils.GetHexFromLong(l_Temp, a_Len, False)
+        Return GeneralUse.CUtils.GetHexFromLong(l_Mask, a_Len, False)
     End Function
 
     Private Sub SetButtonState(ByVal a_ena As Boolean)
 
-        Dim v_isOnline As Boolean = False
-        Dim l_updateEnabled As Boolean = False
-        Dim v_resetEnabled As Boolean = False
+        Dim l_isOnline As Boolean = False
+        Dim l_resetAllEnabled As Boolean = False
+        Dim l_resetMarkedEnabled As Boolean = False
 
         ' When a_ena is False, every button is disabled. Reset All and Reset Marked need an access
         ' level of at least 1, Reset Marked also a marked row. Update needs only a communication
         ' item and an idle state.
         If a_ena = True Then
-            v_isOnline = (Me.FunctionArguments(C_VersionPrm).CommunicationItem <> "")
+            l_isOnline = (Me.FunctionArguments(C_VersionPrm).CommunicationItem <> "")
 
             If Me.FunctionArguments(C_DTM_AccessLevel).IntValue >= 1 Then
-                l_updateEnabled = v_isOnline
-                v_resetEnabled = v_isOnline And (m_StdBitForResetExists Or m_ExtBitForResetExists)
+                l_resetAllEnabled = l_isOnline
+                l_resetMarkedEnabled = l_isOnline And (m_StdBitForResetExists Or m_ExtBitForResetExists)
             End If
         End If
 
-        Me.btnUpdate.Enabled = (v_isOnline And (Me.m_State = eStates.NoAction))
-        Me.btnResetMarkedFlags.Enabled = (v_resetEnabled And (Me.m_State = eStates.NoAction))
-        Me.btnResetAllFlags.Enabled = (l_updateEnabled And (Me.m_State = eStates.NoAction))
+        Me.btnUpdate.Enabled = (l_isOnline And (Me.m_State = eStates.NoAction))
+        Me.btnResetMarkedFlags.Enabled = (l_resetMarkedEnabled And (Me.m_State = eStates.NoAction))
+        Me.btnResetAllFlags.Enabled = (l_resetAllEnabled And (Me.m_State = eStates.NoAction))
 
     End Sub
 
@@ -378,8 +378,8 @@ Public Class CDiagnosisHistory
 
     Private Sub ResetDiagnosisHistory()
 
-        Dim l_St2 As String
-        Dim l_St4 As String
+        Dim l_StdMask As String
+        Dim l_ExtMask As String
         Dim l_args(1) As IFunctionArgument
 
         '
@@ -394,17 +394,17 @@ Public Class CDiagnosisHistory
         If Me.m_ResetAllBits = True Then
             ' All zeros is the mask that resets every flag. The lengths of 8 and 12 hex digits
             ' match the masks built from the grids.
-            l_St2 = "00000000"
-            l_St4 = "000000000000"
+            l_StdMask = "00000000"
+            l_ExtMask = "000000000000"
         Else
-            l_St2 = ExtractMaskFromFlexGrid(Me.FG_Std, Me.m_Diag, 8)
-            l_St4 = ExtractMaskFromFlexGrid(Me.FG_Ext, Me.m_DiagExt, 12)
+            l_StdMask = ExtractMaskFromFlexGrid(Me.FG_Std, Me.m_Diag, 8)
+            l_ExtMask = ExtractMaskFromFlexGrid(Me.FG_Ext, Me.m_DiagExt, 12)
         End If
 
         ' The masks are written into the same arguments that hold the history values. The read
         ' that follows the write replaces them with the values from the device.
-        Me.FunctionArguments(C_DiagStdHistory).Value = l_St2
-        Me.FunctionArguments(C_DiagExtHistory).Value = l_St4
+        Me.FunctionArguments(C_DiagStdHistory).Value = l_StdMask
+        Me.FunctionArguments(C_DiagExtHistory).Value = l_ExtMask
 
         l_args(0) = Me.FunctionArguments(C_DiagStdHistory)
         l_args(1) = Me.FunctionArguments(C_DiagExtHistory)

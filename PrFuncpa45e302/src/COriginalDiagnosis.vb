@@ -84,7 +84,7 @@ Inherits CJaldetoAuxPrivateGUIComm
                 Me.FG_Std(0, 2) = .GetEntry("Diag_colFilter")
                 For i As Integer = 0 To Me.m_Diag.Length - 1
                     Me.m_Diag(i).BitName = .GetEntry(Me.m_Diag(i).DictionaryID)
-                    ' TableRow is the row the bit was last drawn in, as UpdateFlextGrid_1
+                    ' TableRow is the row the bit was last drawn in, as UpdateFlexGridSetBitsFirst
                     ' reorders the rows.
                     Me.FG_Std(m_Diag(i).TableRow, 0) = m_Diag(i).BitName
                 Next
@@ -126,18 +126,18 @@ Inherits CJaldetoAuxPrivateGUIComm
         Dim rangeSTD As C1.Win.C1FlexGrid.CellRange
         ' Value column and header row of both grids get a gray, right-aligned style.
         rangeSTD = Me.FG_Std.GetCellRange(1, 1, Me.FG_Std.Rows.Count - 1, 1)
-        Dim stbl As C1.Win.C1FlexGrid.CellStyle = Me.FG_Std.Styles.Add("Gray", Me.FG_Std.GetCellStyle(1, 1))
-        stbl.BackColor = Drawing.Color.FromKnownColor(Drawing.KnownColor.Control)
-        stbl.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
-        rangeSTD.Style = stbl
+        Dim grayStyle As C1.Win.C1FlexGrid.CellStyle = Me.FG_Std.Styles.Add("Gray", Me.FG_Std.GetCellStyle(1, 1))
+        grayStyle.BackColor = Drawing.Color.FromKnownColor(Drawing.KnownColor.Control)
+        grayStyle.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
+        rangeSTD.Style = grayStyle
         rangeSTD = Me.FG_Std.GetCellRange(0, 0, 0, Me.FG_Std.Cols.Count - 1)
-        rangeSTD.Style = stbl
+        rangeSTD.Style = grayStyle
 
         Dim rangeEXT As C1.Win.C1FlexGrid.CellRange
         rangeEXT = Me.FG_Ext.GetCellRange(1, 1, Me.FG_Ext.Rows.Count - 1, 1)
-        rangeEXT.Style = stbl
+        rangeEXT.Style = grayStyle
         rangeEXT = Me.FG_Ext.GetCellRange(0, 0, 0, Me.FG_Ext.Cols.Count - 1)
-        rangeEXT.Style = stbl
+        rangeEXT.Style = grayStyle
         '//END Style zuweisen
 
         'Definiert welch dictionaries geladen werden sollen.
@@ -150,7 +150,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         If a_args(0).CommunicationItem <> "" Then
             Me.btnUpdate_Click(Me.btnUpdate, EventArgs.Empty)
         Else
-            m_state = eStates.NoAction
+            m_State = eStates.NoAction
             m_CommAction = eCommTransAction.NoAction
         End If
 
@@ -181,7 +181,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         Next
     End Sub
 
-    Private Sub UpdateFlextGrid_1(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal a_DiagInfo() As T_BitInfo, ByVal a_DiagValue As String, ByVal a_DiagMaskValue As String)
+    Private Sub UpdateFlexGridSetBitsFirst(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal a_DiagInfo() As T_BitInfo, ByVal a_DiagValue As String, ByVal a_DiagMaskValue As String)
         Dim bitVal As Boolean
         Dim i, row As Integer
 
@@ -226,7 +226,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         Next
     End Sub
 
-    Private Sub UpdateFlextGrid_2(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal a_DiagInfo() As T_BitInfo, ByVal a_DiagValue As String, ByVal a_DiagMaskValue As String)
+    Private Sub UpdateFlexGridInTableOrder(ByVal a_FG As C1.Win.C1FlexGrid.C1FlexGrid, ByVal a_DiagInfo() As T_BitInfo, ByVal a_DiagValue As String, ByVal a_DiagMaskValue As String)
         Dim i As Integer
 
         ' String 0000 in DWORD.
@@ -244,8 +244,8 @@ Inherits CJaldetoAuxPrivateGUIComm
     End Sub
 
     Private Sub UpdateGUI()
-        Me.UpdateFlextGrid_1(Me.FG_Std, Me.m_Diag, Me.FunctionArguments(C_DiagStdOrg).Value, Me.FunctionArguments(C_DiagStdMaskM).Value)
-        Me.UpdateFlextGrid_1(Me.FG_Ext, Me.m_DiagExt, Me.FunctionArguments(C_DiagExtOrg).Value, Me.FunctionArguments(C_DiagExtMaskM).Value)
+        Me.UpdateFlexGridSetBitsFirst(Me.FG_Std, Me.m_Diag, Me.FunctionArguments(C_DiagStdOrg).Value, Me.FunctionArguments(C_DiagStdMaskM).Value)
+        Me.UpdateFlexGridSetBitsFirst(Me.FG_Ext, Me.m_DiagExt, Me.FunctionArguments(C_DiagExtOrg).Value, Me.FunctionArguments(C_DiagExtMaskM).Value)
     End Sub
 
     Private Function ExtractMaskFromFlexGrid(ByVal a_fg As C1.Win.C1FlexGrid.C1FlexGrid, ByVal a_Diag() As T_BitInfo, ByVal a_Len As Integer) As String
@@ -257,7 +257,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         ' is FFFFFFF7. An a_Len above 12 exceeds the source string and throws.
         mask = GetLongFromHex("FFFFFFFFFFFF".Substring(0, a_Len), False)
         For i = 0 To a_Diag.Length - 1
-            ' TableRow is used, not i + 1, because UpdateFlextGrid_1 reorders rows on every
+            ' TableRow is used, not i + 1, because UpdateFlexGridSetBitsFirst reorders rows on every
             ' refresh. Reading by TableRow takes each bit's filter from the row it was last drawn
             ' in.
             If CType(a_fg(a_Diag(i).TableRow, 2), Boolean) = False Then
@@ -285,8 +285,8 @@ Inherits CJaldetoAuxPrivateGUIComm
             End If
         End If
 
-        Me.btnUpdate.Enabled = (readEnabled And Me.m_state = eStates.NoAction)
-        Me.btnWriteMasks.Enabled = (writeEnabled And Me.m_state = eStates.NoAction)
+        Me.btnUpdate.Enabled = (readEnabled And Me.m_State = eStates.NoAction)
+        Me.btnWriteMasks.Enabled = (writeEnabled And Me.m_State = eStates.NoAction)
     End Sub
 
 #End Region
@@ -476,7 +476,7 @@ Inherits CJaldetoAuxPrivateGUIComm
 
     Private Sub OperationWithDevice_Error(ByVal a_args As IKS.DTM.PrivateFunctions.ICommunicationItemEventArgs) Handles Me.CommTransactionsFinishedWithError
         ' Errors that arrive while no sequence of this panel is running are ignored.
-        If (m_state = eStates.NoAction) Then Exit Sub
+        If (m_State = eStates.NoAction) Then Exit Sub
 
         Me.CloseConnection()
         Me.m_State = eStates.NoAction

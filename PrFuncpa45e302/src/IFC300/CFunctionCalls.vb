@@ -67,7 +67,7 @@ Public Class CFunctionCalls
     ' Get Lower/Higher LFC Hysteresis Range
     Public Shared Function GetLFCHysteresis_Range(ByVal a_args() As IKS.DTM.PrivateFunctions.IFunctionArgument, ByVal a_env As IKS.DTM.PrivateFunctions.IAppEnvironment) As String
         Dim sRange As String
-        Dim dTemp As Double
+        Dim dDifference As Double
 
         ' One argument gives the higher range as half the value, so 10 gives "0..5".
         If a_args.Length = 1 Then
@@ -75,15 +75,15 @@ Public Class CFunctionCalls
             sRange = "0.." & GeneralUse.CUtils.AdjustDoubleToSingle(a_args(0).DoubleValue / 2).ToString.Replace(",", ".")
         Else
             ' Lower LFC Hysteresis
-            dTemp = a_args(0).DoubleValue - a_args(1).DoubleValue
+            dDifference = a_args(0).DoubleValue - a_args(1).DoubleValue
             ' When the second value reaches or exceeds the first, no range is left and "0.0" is
             ' returned.
-            If dTemp <= 0.0 Then
+            If dDifference <= 0.0 Then
                 sRange = "0.0"
             Else
                 ' The comma is swapped so the bound always uses a dot, whatever the current
                 ' culture.
-                sRange = "0.." & GeneralUse.CUtils.AdjustDoubleToSingle(dTemp).ToString.Replace(",", ".")
+                sRange = "0.." & GeneralUse.CUtils.AdjustDoubleToSingle(dDifference).ToString.Replace(",", ".")
             End If
         End If
 
