@@ -148,7 +148,7 @@ Public Class CDisplayMessages
 
         cbxCyclicUpdate.BackColor = JALDETO.GUI.CStyleGuideColors.COLOR_BACKGROUND
 
-        cbxCyclicUpdate.Enabled = (Me.FunctionArguments(0).CommunicationItem <> "")
+        cbxCyclicUpdate.Enabled = (Me.FunctionArguments(C_VersionPrm).CommunicationItem <> "")
 
         AddBitTable(m_DisErrors, a_args(C_ErrorTable).Value, a_env)
         AddBitTable(m_DisApplication, a_args(C_ApplicationTable).Value, a_env)
@@ -308,7 +308,7 @@ Public Class CDisplayMessages
         ' The state is set before the read starts, so OperationWithDevice_Success knows which step
         ' has just finished.
         m_State = eStates.ReadVersion
-        Call ReadFromDevice(Me.FunctionArguments(0))
+        Call ReadFromDevice(Me.FunctionArguments(C_VersionPrm))
     End Sub
 
     Private Sub ReadMessages()

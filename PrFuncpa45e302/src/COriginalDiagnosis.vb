@@ -114,7 +114,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         Me.btnWriteMasks.BackColor = Color.Transparent
 
         ' Buttons stay disabled unless the first argument names a communication item.
-        Me.SetButtonState(a_args(0).CommunicationItem <> "")
+        Me.SetButtonState(a_args(C_VersionPrm).CommunicationItem <> "")
 
         ' m_Diag and m_DiagExt must be filled here, before SetLanguage below. SetLanguage reads
         ' their DictionaryIDs and stores the BitNames that UpdateGUI later writes into column 0.
@@ -147,7 +147,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         Me.SetLanguage(a_env.Language)
 
         ' With a communication item present, the panel reads the device as soon as it opens.
-        If a_args(0).CommunicationItem <> "" Then
+        If a_args(C_VersionPrm).CommunicationItem <> "" Then
             Me.btnUpdate_Click(Me.btnUpdate, EventArgs.Empty)
         Else
             m_State = eStates.NoAction
@@ -395,7 +395,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         Dim FG As C1.Win.C1FlexGrid.C1FlexGrid = DirectCast(sender, C1.Win.C1FlexGrid.C1FlexGrid)
 
         'Only owenr cyn change Mask Bits
-        If e.Col = 2 AndAlso Me.FunctionArguments(2).IntValue < 1 Then
+        If e.Col = 2 AndAlso Me.FunctionArguments(C_DTM_AccessLevel).IntValue < 1 Then
             CUtils.FrameMessage(AppEnvironment, "$msg_EnterServicePassword", "$cpt_IFC300FlowDTM", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             e.Cancel = True
         End If

@@ -114,7 +114,7 @@ Public Class CProfibusMeasurement
 
         ' More than seven arguments means the range arguments are present. Otherwise the range
         ' rows and bar graph stay hidden.
-        m_ShowBarGraph = (a_args.Length > 7)
+        m_ShowBarGraph = (a_args.Length > C_LowRange)
 
         pcOutVal.AppEnv = a_env
         pcOutVal.FuncArg = a_args(C_OutValue)
