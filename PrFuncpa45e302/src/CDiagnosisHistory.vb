@@ -103,7 +103,7 @@ Public Class CDiagnosisHistory
                 Me.FG_Std.Item(0, 0) = .GetEntry("Diag_colName")
                 Me.FG_Std.Item(0, 1) = .GetEntry("Diag_colValue")
                 Dim l_Diag As Integer
-                For l_Diag = 0 To CInt(Me.m_Diag.Length - 1)
+                For l_Diag = 0 To Me.m_Diag.Length - 1
                     ' BitName is stored because UpdateFlexGridSetBitsFirst rewrites the row names from
                     ' it when it reorders the rows. TableRow is the row the bit was last drawn in.
                     Me.m_Diag(l_Diag).BitName = .GetEntry(Me.m_Diag(l_Diag).DictionaryID)
@@ -113,7 +113,7 @@ Public Class CDiagnosisHistory
                 Me.lblDiagExt.Text = .GetEntry("Diag_Extension")
                 Me.FG_Ext.Item(0, 0) = .GetEntry("Diag_colName")
                 Me.FG_Ext.Item(0, 1) = .GetEntry("Diag_colValue")
-                For l_Diag = 0 To CInt(Me.m_DiagExt.Length - 1)
+                For l_Diag = 0 To Me.m_DiagExt.Length - 1
                     Me.m_DiagExt(l_Diag).BitName = .GetEntry(Me.m_DiagExt(l_Diag).DictionaryID)
                     Me.FG_Ext.Item(Me.m_DiagExt(l_Diag).TableRow, 0) = Me.m_DiagExt(l_Diag).BitName
                 Next
@@ -203,7 +203,7 @@ Public Class CDiagnosisHistory
         a_fg.Rows.Count = l_MaxNodes + 1
 
         Dim l_Diag As Integer
-        For l_Diag = 0 To CInt(l_MaxNodes - 1)
+        For l_Diag = 0 To l_MaxNodes - 1
             'get data from the string
             a_Diag(l_Diag).DictionaryID = l_ValueArr(l_Diag, 1).Replace("$", "")
             ' The Value column holds the bit index, so an index of 5 gives the position 32. For
@@ -225,9 +225,6 @@ Public Class CDiagnosisHistory
         Dim l_RowNum As Integer
 
         l_DiagValue = GeneralUse.CUtils.GetLongFromHex(a_DiagValue, False)
-        For Each l_diagItem As T_BitInfo In a_DiagInfo
-            l_diagItem.TableRow = 0
-        Next
 
         l_RowNum = 1
         For l_Diag = 0 To a_DiagInfo.Length - 1

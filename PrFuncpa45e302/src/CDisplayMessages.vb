@@ -45,8 +45,6 @@ Public Class CDisplayMessages
     Const C_InformationTable As Integer = 9 'index TableInformationMessages_
     Const C_InformationPrm As Integer = 10  'index PrmDispInfo_
 
-    Private m_Diag_() As T_BitInfo
-
     Private m_DisErrors() As T_BitInfo
     Private m_DisApplication() As T_BitInfo
     Private m_DisUncertain() As T_BitInfo

@@ -190,10 +190,6 @@ Inherits CJaldetoAuxPrivateGUIComm
         Dim DiagMask As Long = GetLongFromHex(a_DiagMaskValue, False)
         Dim basePos As Long
 
-        For Each t As T_BitInfo In a_DiagInfo
-            t.TableRow = 0
-        Next
-
         'indicates all togeher with value
         row = 1
         ' Active bits are drawn first, then inactive ones in a second pass, so rows follow set
@@ -392,8 +388,6 @@ Inherits CJaldetoAuxPrivateGUIComm
     End Sub
 
     Private Sub FlexGrid_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles FG_Ext.ValidateEdit, FG_Std.ValidateEdit
-        Dim FG As C1.Win.C1FlexGrid.C1FlexGrid = DirectCast(sender, C1.Win.C1FlexGrid.C1FlexGrid)
-
         'Only owenr cyn change Mask Bits
         If e.Col = 2 AndAlso Me.FunctionArguments(C_DTM_AccessLevel).IntValue < 1 Then
             CUtils.FrameMessage(AppEnvironment, "$msg_EnterServicePassword", "$cpt_IFC300FlowDTM", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)

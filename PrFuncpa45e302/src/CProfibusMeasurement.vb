@@ -88,13 +88,9 @@ Public Class CProfibusMeasurement
             cpHighRange.SetLanguage(Translator)
             cpLowRange.SetLanguage(Translator)
 
-            Dim lTranslator As CJaldetoPrivateGUITranslator = Me.Translator
             ' The two leading spaces keep the header text off the left edge.
-            lblHeader.Text = "  " & lTranslator.GetEntry("Measurement_Header")
-            cbxCyclicUpdate.Text = lTranslator.GetEntry("cbx_CyclicUpdate")
-
-
-            lTranslator = Nothing
+            lblHeader.Text = "  " & Translator.GetEntry("Measurement_Header")
+            cbxCyclicUpdate.Text = Translator.GetEntry("cbx_CyclicUpdate")
         Catch ex As Exception
             GeneralUse.CUtils.ShowException(System.Reflection.MethodBase.GetCurrentMethod, ex, Me.AppEnvironment)
         End Try
