@@ -190,7 +190,7 @@ Inherits CJaldetoAuxPrivateGUIComm
         Dim DiagMask As Long = GetLongFromHex(a_DiagMaskValue, False)
         Dim basePos As Long
 
-        'indicates all togeher with value
+        'indicates all together with value
         row = 1
         ' Active bits are drawn first, then inactive ones in a second pass, so rows follow set
         ' bits rather than table order.
@@ -316,7 +316,7 @@ Inherits CJaldetoAuxPrivateGUIComm
 
 #End Region
 
-#Region " Data Transfer to / from Devce "
+#Region " Data Transfer to / from Device "
     Private Enum eCommTransAction
         NoAction = 0
         ReadVersion = 1
@@ -388,7 +388,7 @@ Inherits CJaldetoAuxPrivateGUIComm
     End Sub
 
     Private Sub FlexGrid_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles FG_Ext.ValidateEdit, FG_Std.ValidateEdit
-        'Only owenr cyn change Mask Bits
+        'Only the owner can change Mask Bits
         If e.Col = 2 AndAlso Me.FunctionArguments(C_DTM_AccessLevel).IntValue < 1 Then
             CUtils.FrameMessage(AppEnvironment, "$msg_EnterServicePassword", "$cpt_IFC300FlowDTM", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
             e.Cancel = True

@@ -21,7 +21,7 @@ Public Class CDtmMain
     Public Const ProgIdId As String = "pa45e302_1_00" & "." & "CDtmMain"
 
     Public Sub New()
-        ' Initialize the DTM base class (STEP 2a)
+        ' Initialize the DTM base class
         MyBase.New(CDtmMain.GetInstallationPath, False)
 
 
